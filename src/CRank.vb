@@ -53,7 +53,7 @@ Public Class SetInfo
     ''' </summary>
     Public Sub SaveAs(ByVal fname As String)
         Dim fs As System.IO.FileStream
-        fs = System.IO.File.OpenWrite(fname)
+        fs = System.IO.File.Create(fname)
         Dim sw As System.IO.StreamWriter
         sw = New System.IO.StreamWriter(fs, System.Text.Encoding.GetEncoding("shift-jis"))
         sw.WriteLine("Comm:このファイルは変更しないで下さい。")

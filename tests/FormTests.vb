@@ -44,4 +44,27 @@ Public Class FormTests
             Assert.Equal("http://help.example/", link.LinkData)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub SavedSettingsComeBackAtStartAfterAShorterSave()
+        Try
+            Using form = Shown()
+                form.Controls("TADDR").Text = "http://www.a-very-long-site-name.example.jp/some/deep/path/"
+                Click(form, "BSAVE")
+                form.Controls("TADDR").Text = "http://s.jp/"
+                form.Controls("TKEY").Text = "順位"
+                form.Controls("TMNUM").Text = "3"
+                Click(form, "BSAVE")
+                Assert.StartsWith("設定内容を保存しました。", form.Controls("LMESS").Text)
+            End Using
+            Using form = Shown()
+                Assert.Equal("http://s.jp/", form.Controls("TADDR").Text)
+                Assert.Equal("順位", form.Controls("TKEY").Text)
+                Assert.Equal("3", form.Controls("TMNUM").Text)
+                Assert.StartsWith("こんにちは！", form.Controls("LMESS").Text)
+            End Using
+        Finally
+            IO.File.Delete(IniFile)
+        End Try
+    End Sub
 End Class
