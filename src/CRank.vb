@@ -424,6 +424,7 @@ Public Class CRank
     ''' With no form, no label or progress bar is touched.
     ''' </summary>
     Public Function GetRank() As Data.DataSet
+        _me = Nothing
         Return _GetRank()
     End Function
 
@@ -438,6 +439,7 @@ Public Class CRank
 
         '保存用のテーブルを作る
         tblTBLX = New Data.DataTable(tblname)
+        mypid = 0
         ds = New Data.DataSet
         ds.Tables.Add(tblTBLX)
 
@@ -614,8 +616,9 @@ Public Class CRank
 
             tblRow = tblTBLX.NewRow()
             ' Only an address that starts with SiteAddr counts as the owner's site. Its rank goes
-            ' to mypages and mypid is the number of ranks stored.
+            ' to mypages, which grows as needed, and mypid is the number of ranks stored.
             If InStr(url, SiteAddr) = 1 Then
+                ReDim Preserve mypages(mypid)
                 mypages(mypid) = count
                 mypid += 1
                 tblRow("Mark") = "◎"

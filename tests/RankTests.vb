@@ -82,6 +82,11 @@ Public Class RankTests
             Assert.True(Grid(form).Visible)
             Assert.Equal(FoundRows, Rows(Results(form)))
             Assert.StartsWith("上位4位まで調査し、あなたのサイトは、2位、4位に見つかりました。", form.Controls("LMESS").Text)
+            ' A second run on the same CRank names only its own ranks.
+            Dim rank As CRank = Ranked("りんご", 1)
+            rank.GetRank(form)
+            rank.GetRank(form)
+            Assert.StartsWith("上位4位まで調査し、あなたのサイトは、2位、4位に見つかりました。", form.Controls("LMESS").Text)
         End Using
     End Sub
 
@@ -131,6 +136,8 @@ Public Class RankTests
         Assert.False(rank.getInfo(Block & "検索結果をすべて表示するには", count))
         Assert.True(rank.getInfo(Block & "検索結果をすべて表示するには 最も的確な結果を表示するために、", count))
         Assert.Equal(3, count)
+        ' The site may hold more than 101 of the ranks.
+        Assert.False(rank.getInfo(String.Concat(Enumerable.Repeat("<p class=g><a href=http://www.site.example.jp/shop/>s</a>", 102)), count))
     End Sub
 
     <Fact>
