@@ -535,10 +535,13 @@ Public Class CRank
         Dim sstr As String = engine.Adr(pnum)
         Dim xstr As String
 
-        ' Each space-separated word is URL-encoded on its own and appended to the page URL.
+        ' Each space-separated word is URL-encoded on its own and appended to the page URL, the
+        ' words joined by "+".
+        Dim sep As String = ""
         For Each ixstr As String In Split(str, " ")
             ixstr = System.Web.HttpUtility.UrlEncode(ixstr)
-            sstr = sstr + ixstr
+            sstr = sstr + sep + ixstr
+            sep = "+"
         Next
 
         Dim myClient As New System.Net.WebClient()
@@ -553,12 +556,16 @@ Public Class CRank
         Else
             sr = New System.IO.StreamReader(strm, System.Text.Encoding.GetEncoding("euc-jp"))
         End If
-        xstr = sr.ReadToEnd
+        Try
+            xstr = sr.ReadToEnd
+        Finally
+            sr.Close()
+            myClient.Dispose()
+        End Try
         ' The whole page is URL-decoded, so addresses parsed later and compared with SiteAddr are
         ' in decoded form.
         Dim dstr As String = System.Web.HttpUtility.UrlDecode(xstr)
         rstr = dstr
-        sr.Close()
         Return rstr
     End Function
 

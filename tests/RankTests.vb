@@ -91,6 +91,11 @@ Public Class RankTests
     End Sub
 
     <Fact>
+    Public Sub EveryWordOfAKeywordIsSearchedFor()
+        Assert.Equal({"1 ふじ http://www.site.example.jp/shop/fuji/ ◎"}, Rows(Ranked("りんご 王様", 1).GetRank().Tables("result")))
+    End Sub
+
+    <Fact>
     Public Sub RanksGoOnAcrossPagesUntilAnEmptyPage()
         Using form = Search("page", "3")
             Dim table As DataTable = Results(form)

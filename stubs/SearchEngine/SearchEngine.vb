@@ -2,8 +2,9 @@
 ' Usage: SearchEngine.exe PORT PAGELIST. It answers GET /search?q=..&num=..[&start=..] on every
 ' address of this machine at PORT, also in proxy form, so http_proxy can point at it. PAGELIST
 ' holds one page a line: address, title and text, tab-separated. The pages whose title or text
-' contain q, ignoring case, are counted in file order, and the num of them from start come back
-' as "<p class=g><a href=ADDRESS>TITLE</a> TEXT" blocks in a UTF-8 HTML page.
+' contain each space-separated word of q, ignoring case, are counted in file order, and the num
+' of them from start come back as "<p class=g><a href=ADDRESS>TITLE</a> TEXT" blocks in a UTF-8
+' HTML page.
 Module SearchEngine
     Sub Main(ByVal args() As String)
         Dim pages() As String = IO.File.ReadAllLines(args(1))
@@ -25,8 +26,8 @@ Module SearchEngine
             Dim found As Integer = 0
             For Each page As String In pages
                 Dim fields() As String = page.Split(ControlChars.Tab)
-                If fields.Length = 3 AndAlso (fields(1).IndexOf(q, StringComparison.OrdinalIgnoreCase) >= 0 _
-                        OrElse fields(2).IndexOf(q, StringComparison.OrdinalIgnoreCase) >= 0) Then
+                If fields.Length = 3 AndAlso q.Split(" "c).All(Function(word) fields(1).IndexOf(word, StringComparison.OrdinalIgnoreCase) >= 0 _
+                        OrElse fields(2).IndexOf(word, StringComparison.OrdinalIgnoreCase) >= 0) Then
                     If found >= start And found < start + num Then
                         html.Append("<p class=g><a href=" & fields(0) & ">" & fields(1) & "</a> " & fields(2) & vbCrLf)
                     End If
