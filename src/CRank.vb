@@ -79,28 +79,18 @@ Public Class SetInfo
             Dim sr As System.IO.StreamReader
             sr = New System.IO.StreamReader(fname, System.Text.Encoding.GetEncoding("shift-jis"))
             Dim line As String = sr.ReadLine()
-            Dim shori As Integer = 0
             Do While Not line Is Nothing
-                shori = shori + 1
-                Dim s As String
-                s = line
                 ' Each Mid offset is the prefix length plus one: "Url:" has 4 characters, so
-                ' Mid(s, 5).
-                If InStr(s, "Url:") = 1 Then
-                    s = Mid(s, 5)
-                    xUrl = s
-                ElseIf InStr(s, "Key:") = 1 Then
-                    s = Mid(s, 5)
-                    xKey = s
-                ElseIf InStr(s, "Mnum:") = 1 Then
-                    s = Mid(s, 6)
-                    xMnum = s
-                ElseIf InStr(s, "Dnum:") = 1 Then
-                    s = Mid(s, 6)
-                    xDnum = s
+                ' Mid(line, 5).
+                If InStr(line, "Url:") = 1 Then
+                    xUrl = Mid(line, 5)
+                ElseIf InStr(line, "Key:") = 1 Then
+                    xKey = Mid(line, 5)
+                ElseIf InStr(line, "Mnum:") = 1 Then
+                    xMnum = Mid(line, 6)
+                ElseIf InStr(line, "Dnum:") = 1 Then
+                    xDnum = Mid(line, 6)
                 End If
-                Dim tfname As String = ""
-                Dim outfname As String = ""
                 line = sr.ReadLine()
             Loop
             sr.Close()
@@ -435,7 +425,7 @@ Public Class CRank
     Public Function _GetRank() As Data.DataSet
         Dim n As Integer
         Dim Site As New RankSite(RankSite.Types.google)
-        Dim xmess, xmess2 As String
+        Dim xmess As String
 
         '保存用のテーブルを作る
         tblTBLX = New Data.DataTable(tblname)
@@ -460,28 +450,24 @@ Public Class CRank
         tblTBLX.PrimaryKey = cols
 
         n = 0
-        Dim targetString As String = " target=_blank"
         If xUrl.LastIndexOf("/") > 7 Then
             SiteAddr = Left(xUrl, xUrl.LastIndexOf("/") + 1)
         Else
             SiteAddr = xUrl + "/"
         End If
 
-        Dim sstr As String = xKey
-        Dim dispcount As Integer = CInt(dispNum / 100)
-        Dim xgkey As String = "<B>キーワード：　「" + xKey + "」</B>"
         Dim line As Boolean
         Dim xsstr As String
         ' At most maxNum pages of 100 are fetched. After the loop, n holds the number of results
         ' seen.
         For k As Integer = 1 To maxNum
-            xsstr = GetHtml(sstr, Site, k)
+            xsstr = GetHtml(xKey, Site, k)
             line = getInfo(xsstr, n)
             If line Then
                 Exit For
             End If
             If Not _me Is Nothing Then
-                _me.LMESS.Text = (k * 100).ToString + "位まで調査しました。"
+                _me.LMESS.Text = (k * dispNum).ToString + "位まで調査しました。"
                 If mypid > 0 Then
                     With _me.LMESS
                         .Text &= " ("
@@ -502,27 +488,21 @@ Public Class CRank
                 _me.Update()
             End If
         Next
-        If mypid = 0 Then
-            xmess = n.ToString + "位まで探しましたが残念ながらありませんでした。"
-        Else
-            xmess = xmess + "でした。"
-        End If
-
         If mypid > 0 Then
-            xmess2 = "上位" + n.ToString + "位まで調査し、あなたのサイトは、"
+            xmess = "上位" + n.ToString + "位まで調査し、あなたのサイトは、"
             For ai As Integer = 1 To mypid
                 If ai <> 1 Then
-                    xmess2 &= "位、"
+                    xmess &= "位、"
                 End If
-                xmess2 &= mypages(ai - 1).ToString
+                xmess &= mypages(ai - 1).ToString
             Next
-            xmess2 &= "位に見つかりました。" + vbCrLf + "※「対象」を押すと上に持ってくる事が出来ますよ。"
+            xmess &= "位に見つかりました。" + vbCrLf + "※「対象」を押すと上に持ってくる事が出来ますよ。"
         Else
-            xmess2 = "上位" + n.ToString + "位まで調査しましたが見つかりませんでした。"
+            xmess = "上位" + n.ToString + "位まで調査しましたが見つかりませんでした。"
         End If
 
         If Not _me Is Nothing Then
-            _me.LMESS.Text = xmess2
+            _me.LMESS.Text = xmess
             _me.ProgressBar1.Visible = False
         End If
         ' All added rows are marked Unchanged before the DataSet is returned.
@@ -531,7 +511,6 @@ Public Class CRank
     End Function
 
     Public Function GetHtml(ByRef str As String, ByRef engine As RankSite, ByRef pnum As Integer) As String
-        Dim rstr As String
         Dim sstr As String = engine.Adr(pnum)
         Dim xstr As String
 
@@ -564,9 +543,7 @@ Public Class CRank
         End Try
         ' The whole page is URL-decoded, so addresses parsed later and compared with SiteAddr are
         ' in decoded form.
-        Dim dstr As String = System.Web.HttpUtility.UrlDecode(xstr)
-        rstr = dstr
-        Return rstr
+        Return System.Web.HttpUtility.UrlDecode(xstr)
     End Function
 
     Public Sub savestr(ByVal astr As String)

@@ -62,7 +62,7 @@ Public Class Form1
             Me.LMESS.Text = "調査数には1以上の整数値を記入して下さい。"
             Exit Sub
         End If
-        rank.maxNum = CInt(TMNUM.Text)
+        rank.maxNum = mn
         Dim ds As DataSet = rank.GetRank(Me)
         ' The styles and the Enter handler are added only on the first run; adding the handler
         ' again on later runs would open one browser window per extra handler on a single cell
