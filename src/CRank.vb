@@ -388,7 +388,7 @@ Public Class CRank
     Public tblname As String = "result"
     Public maxNum As Integer = 2
     Dim dispNum As Integer = 100
-    Dim tblTBLX
+    Dim tblResult
 
     Dim ds As Data.DataSet
     Dim SiteAddr As String
@@ -428,10 +428,10 @@ Public Class CRank
         Dim xmess As String
 
         '保存用のテーブルを作る
-        tblTBLX = New Data.DataTable(tblname)
+        tblResult = New Data.DataTable(tblname)
         mypid = 0
         ds = New Data.DataSet
-        ds.Tables.Add(tblTBLX)
+        ds.Tables.Add(tblResult)
 
         Dim col, colname, coladr, colMark
         col = New Data.DataColumn("No.", System.Type.GetType("System.Int32"))
@@ -440,14 +440,14 @@ Public Class CRank
         colname = New Data.DataColumn("Name", System.Type.GetType("System.String"))
         coladr = New Data.DataColumn("Address", System.Type.GetType("System.String"))
         ' The column order in the table is No., Name, Address, Mark.
-        tblTBLX.Columns.Add(col)
-        tblTBLX.Columns.Add(colname)
-        tblTBLX.Columns.Add(coladr)
-        tblTBLX.Columns.Add(colMark)
+        tblResult.Columns.Add(col)
+        tblResult.Columns.Add(colname)
+        tblResult.Columns.Add(coladr)
+        tblResult.Columns.Add(colMark)
 
         Dim cols(0) As Data.DataColumn
         cols(0) = col
-        tblTBLX.PrimaryKey = cols
+        tblResult.PrimaryKey = cols
 
         n = 0
         If xUrl.LastIndexOf("/") > 7 Then
@@ -456,14 +456,14 @@ Public Class CRank
             SiteAddr = xUrl + "/"
         End If
 
-        Dim line As Boolean
+        Dim lastPage As Boolean
         Dim xsstr As String
         ' At most maxNum pages of 100 are fetched. After the loop, n holds the number of results
         ' seen.
         For k As Integer = 1 To maxNum
             xsstr = GetHtml(xKey, Site, k)
-            line = getInfo(xsstr, n)
-            If line Then
+            lastPage = getInfo(xsstr, n)
+            If lastPage Then
                 Exit For
             End If
             If Not _me Is Nothing Then
@@ -559,34 +559,34 @@ Public Class CRank
     ''' </summary>
     Public Function getInfo(ByVal aastr As String, ByRef count As Integer) As Boolean
         Dim tblRow As Data.DataRow
-        Dim xPosi, line As Integer
-        Dim asn As Integer = 0
+        Dim xPosi, tagEnd As Integer
+        Dim hits As Integer = 0
         Dim astr As String = aastr
         xPosi = InStr(astr, "<p class=g>")
-        Dim count2 As Integer
+        Dim linkEnd As Integer
         Do While xPosi > 0
-            asn = asn + 1
+            hits = hits + 1
             count += 1
             ' Skips the 11 characters of "<p class=g>", so astr now starts at the result's link.
             astr = Mid(astr, xPosi + 11)
-            line = astr.IndexOf(">")
-            count2 = astr.IndexOf("</a>")
-            Dim url As String = Mid(astr, 9, line - 8)
-            Dim name2 As String = Mid(astr, line + 2, count2 - line - 1)
+            tagEnd = astr.IndexOf(">")
+            linkEnd = astr.IndexOf("</a>")
+            Dim url As String = Mid(astr, 9, tagEnd - 8)
+            Dim name2 As String = Mid(astr, tagEnd + 2, linkEnd - tagEnd - 1)
             name2 = Replace(name2, "<b>", "")
             name2 = Replace(name2, "</b>", "")
             If InStr(name2, "<font ") = 1 Then
-                Dim xk As String
+                Dim filetype As String
                 If InStr(name2, "[FLASH]") > 0 Then
-                    xk = "[FLASH]"
+                    filetype = "[FLASH]"
                 ElseIf InStr(name2, "[PDF]") Then
-                    xk = "[PDF]"
+                    filetype = "[PDF]"
                 ElseIf InStr(name2, "[XLS]") Then
-                    xk = "[EXCEL]"
+                    filetype = "[EXCEL]"
                 ElseIf InStr(name2, "[DOC]") Then
-                    xk = "[WORD]"
+                    filetype = "[WORD]"
                 Else
-                    xk = "[???]"
+                    filetype = "[???]"
                 End If
                 url = Mid(astr, InStr(astr, "<a href="))
                 url = Mid(url, 9)
@@ -595,10 +595,10 @@ Public Class CRank
                 url = Mid(url, 1, InStr(url, ">") - 1)
                 ' LastIndexOf is 0-based and Mid is 1-based, so +2 starts just after the last
                 ' slash.
-                name2 = xk + " " + Mid(url, url.LastIndexOf("/") + 2)
+                name2 = filetype + " " + Mid(url, url.LastIndexOf("/") + 2)
             End If
 
-            tblRow = tblTBLX.NewRow()
+            tblRow = tblResult.NewRow()
             ' Only an address that starts with SiteAddr counts as the owner's site. Its rank goes
             ' to mypages, which grows as needed, and mypid is the number of ranks stored.
             If InStr(url, SiteAddr) = 1 Then
@@ -614,10 +614,10 @@ Public Class CRank
             tblRow("No.") = count
             tblRow("Name") = name2
             tblRow("Address") = url
-            tblTBLX.Rows.Add(tblRow)
+            tblResult.Rows.Add(tblRow)
             xPosi = InStr(astr, "<p class=g>")
         Loop
-        If asn = 0 Then
+        If hits = 0 Then
             Return True
         Else
             If (InStr(aastr, "検索結果をすべて表示するには") > 0 And InStr(aastr, "最も的確な結果を表示するために、") > 0) Then

@@ -107,7 +107,7 @@ Public Class Form1
             tb = CType(cstyle.TextBox, DataGridTextBox)
             ' cstyle now holds the Address column, so only entering an Address cell opens a page,
             ' using that cell's text as the address.
-            AddHandler tb.Enter, AddressOf DataGrid1_CellKeyPress
+            AddHandler tb.Enter, AddressOf AddressCell_Enter
 
         End If
         Dim wd As Integer = 718
@@ -120,13 +120,13 @@ Public Class Form1
         Me.DataGrid1.Visible = True
 
     End Sub
-    Private Sub DataGrid1_CellKeyPress(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim rnk As System.Windows.Forms.DataGridTextBox
-        rnk = CType(sender, System.Windows.Forms.DataGridTextBox)
+    Private Sub AddressCell_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim tb As System.Windows.Forms.DataGridTextBox
+        tb = CType(sender, System.Windows.Forms.DataGridTextBox)
         'IE起動
         Dim ie As New SHDocVw.InternetExplorerClass
         ie.Visible = True
-        ie.Navigate(rnk.Text)
+        ie.Navigate(tb.Text)
         System.Runtime.InteropServices.Marshal.ReleaseComObject(ie)
     End Sub
     Private Sub BSAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BSAVE.Click
