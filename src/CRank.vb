@@ -103,7 +103,7 @@ End Class
 
 Public Class RankSiteColloction
     Inherits CollectionBase
-    Default Public Property Item(ByVal intIndex As Integer) As RankSite  '実習7
+    Default Public Property Item(ByVal intIndex As Integer) As RankSite
         Get
             Return CType(List(intIndex), RankSite)
         End Get
@@ -251,7 +251,7 @@ End Class
 
 Public Class KeyWordColloction
     Inherits CollectionBase
-    Default Public Property Item(ByVal intIndex As Integer) As KeyWord  '実習7
+    Default Public Property Item(ByVal intIndex As Integer) As KeyWord
         Get
             Return CType(List(intIndex), KeyWord)
         End Get

@@ -17,7 +17,7 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        addlink() ' 追加
+        addlink()
 
         Dim xstat As Boolean
         Dim sinfo As New SetInfo()
@@ -36,7 +36,6 @@ Public Class Form1
         Me.DataGrid1.Visible = False
 
     End Sub
-    ' 追加
     Public Sub addlink()
         Me.LinkLabel1.Links(0).Visited = True
         Me.LinkLabel1.Text = "ヘルプ"
